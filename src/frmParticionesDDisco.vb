@@ -53,6 +53,10 @@ L1:
                     colUnidadesInexistentes.Add(Uni)
                 Next
             End If
+            ' colAlarmas must exist before the first check in ConstruyeTablaParticiones, and before
+            ' CrearLicenciador and IniciarTemporizador, because each of them can raise alerts that
+            ' are added to colAlarmas.
+            colAlarmas = New Collection
             smMonitor = New SpaceMonitor(Me)
             smMonitor.ConstruyeTablaParticiones()
             drParticiones.DataSource = dtParticiones
@@ -72,9 +76,6 @@ L1:
             lblBytesDPorcentajeLLeno.DataBindings.Add("Text", dtvVista, "EsPaAlertarEspacioLibre", True, DataSourceUpdateMode.OnPropertyChanged)
             udActual.DataBindings.Add("MostrarAlerta", dtvVista, "Alertado", True, DataSourceUpdateMode.OnPropertyChanged)
             drParticiones.DataSource = dtvVista
-            ' colAlarmas must exist before CrearLicenciador and IniciarTemporizador, because
-            ' either can start the monitor timer whose alerts are added to colAlarmas.
-            colAlarmas = New Collection
             CrearLicenciador()
             smMonitor.IniciarTemporizador()
             ' txtPuerto has MaxLength 5, so the later CInt of its text stays within Integer.
