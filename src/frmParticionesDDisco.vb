@@ -720,8 +720,9 @@ L1:
     Private Sub frmParticionesDDisco_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         Try
             ' Minimizing hides the window and leaves only the tray icon, whose balloon shows for
-            ' 10 000 ms.
-            If Me.WindowState = FormWindowState.Minimized Then
+            ' 10 000 ms. The Resize that Mono raises while the window is shown again from the tray
+            ' must not send it back there.
+            If Me.WindowState = FormWindowState.Minimized AndAlso Not niBarraTareas.Visible Then
                 niBarraTareas.Visible = True
                 niBarraTareas.ShowBalloonTip(10000, Application.ProductName, "¡Hola! aquí estoy." & vbNewLine & "Haz doble click en mi cuando quieras abrirme.", ToolTipIcon.Info)
                 Me.Visible = False
