@@ -13,12 +13,15 @@ Public Class PruebasLicencia
                      Assert.True(CType(Privado(F, "_smMonitor"), SpaceMonitor).TemporizadorEstaActivo)
                      Mensajes(Sub() F.Close(), DialogResult.Yes)
 
+                     Dim Registro = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Evnelio", "alertas.log")
+                     Dim Inicio = If(IO.File.Exists(Registro), IO.File.ReadAllText(Registro).Length, 0)
                      Configuracion.FechaInstalacion = Date.Today.AddDays(-31)
                      Configuracion.Save()
                      Assert.Equal({"El tiempo de prueba ha terminado para Evnelio."}, Mensajes(Sub() F = AbrirPrincipal()))
                      Assert.Equal("Licencia vencida", F.llLicencia.Text)
                      Assert.False(CType(Privado(F, "_smMonitor"), SpaceMonitor).TemporizadorEstaActivo)
                      Assert.Equal({"El tiempo de licencia de Evnelio ha vencido. No es posible guardar la información."}, Mensajes(Sub() F.btnGuardar.PerformClick()))
+                     Assert.Contains("Aviso" & vbTab & "frmParticionesDDisco" & vbTab & vbTab & "Ha terminado el tiempo de prueba de Evnelio", IO.File.ReadAllText(Registro).Substring(Inicio))
                  End Sub)
     End Sub
 

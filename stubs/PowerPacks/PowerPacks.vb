@@ -12,6 +12,15 @@ Namespace Microsoft.VisualBasic.PowerPacks
         Inherits Panel
 
         Public Property ItemIndex As Integer = -1
+
+        ' Mono can stack the first copy's window under those it creates after it: once every copy's
+        ' window exists, sending each to the back in turn restates the template's order.
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            For count As Integer = 1 To Controls.Count
+                Controls(0).SendToBack()
+            Next
+        End Sub
     End Class
 
     Public Class DataRepeaterItemEventArgs
