@@ -1,6 +1,5 @@
 Imports System.IO
 Imports Evnelio
-Imports Microsoft.VisualBasic.PowerPacks
 
 ''' <summary>
 ''' The jobs of the drive list: start, the items, setting and removing a threshold, and the three

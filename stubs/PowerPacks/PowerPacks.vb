@@ -52,7 +52,7 @@ Namespace Microsoft.VisualBasic.PowerPacks
         Private ReadOnly template As New DataRepeaterItem
         Private ReadOnly items As New List(Of DataRepeaterItem)
         Private source As Object
-        Private list As IList
+        Private rows As IList
         Private current As Integer = -1
 
         Public Event ItemCloning As EventHandler(Of DataRepeaterItemCloneEventArgs)
@@ -88,10 +88,10 @@ Namespace Microsoft.VisualBasic.PowerPacks
                 Return source
             End Get
             Set(ByVal value As Object)
-                If TypeOf list Is IBindingList Then RemoveHandler DirectCast(list, IBindingList).ListChanged, AddressOf List_ListChanged
+                If TypeOf rows Is IBindingList Then RemoveHandler DirectCast(rows, IBindingList).ListChanged, AddressOf List_ListChanged
                 source = value
-                list = If(TypeOf value Is IListSource, DirectCast(value, IListSource).GetList(), TryCast(value, IList))
-                If TypeOf list Is IBindingList Then AddHandler DirectCast(list, IBindingList).ListChanged, AddressOf List_ListChanged
+                rows = If(TypeOf value Is IListSource, DirectCast(value, IListSource).GetList(), TryCast(value, IList))
+                If TypeOf rows Is IBindingList Then AddHandler DirectCast(rows, IBindingList).ListChanged, AddressOf List_ListChanged
                 While items.Count > 0
                     RemoveLastItem()
                 End While
@@ -106,7 +106,7 @@ Namespace Microsoft.VisualBasic.PowerPacks
         ' Adds or removes items at the end until there is one per row, then points each item at its
         ' own row again, since rows added or removed before it move every item's position.
         Private Sub Synchronize()
-            Dim count As Integer = If(list Is Nothing, 0, list.Count)
+            Dim count As Integer = If(rows Is Nothing, 0, rows.Count)
             Dim before As Integer = items.Count
             While items.Count > count
                 RemoveLastItem()
