@@ -75,6 +75,14 @@ Module Ayudante
         Loop While Date.Now < Fin
     End Sub
 
+    ' The window manager answers in its own time: waits up to 5 seconds for the condition.
+    Public Sub EsperarQue(ByVal Condicion As Func(Of Boolean))
+        Dim Fin As Date = Date.Now.AddSeconds(5)
+        Do Until Condicion() OrElse Date.Now > Fin
+            Esperar(50)
+        Loop
+    End Sub
+
     Public Function AbrirPrincipal() As frmParticionesDDisco
         Dim F As frmParticionesDDisco = Formularios.frmParticionesDDisco
         F.Show()

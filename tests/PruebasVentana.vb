@@ -32,7 +32,7 @@ Public Class PruebasVentana
                      Dim F = AbrirPrincipal()
                      Dim Icono = CType(Privado(F, "_niBarraTareas"), NotifyIcon)
                      F.WindowState = FormWindowState.Minimized
-                     Esperar(300)
+                     EsperarQue(Function() Not F.Visible)
                      Assert.False(F.Visible)
                      Assert.True(Icono.Visible)
                      Llamar(F, "niBarraTareas_DoubleClick", Icono, EventArgs.Empty)
@@ -41,9 +41,9 @@ Public Class PruebasVentana
                      Assert.False(Icono.Visible)
 
                      F.WindowState = FormWindowState.Minimized
-                     Esperar(300)
+                     EsperarQue(Function() Icono.Visible)
                      Llamar(Global.Evnelio.My.MyProject.Application, "MyApplication_StartupNextInstance", Nothing, New StartupNextInstanceEventArgs(New ReadOnlyCollection(Of String)({}), True))
-                     Esperar(300)
+                     EsperarQue(Function() F.WindowState = FormWindowState.Normal)
                      Assert.True(F.Visible)
                      Assert.Equal(FormWindowState.Normal, F.WindowState)
                      Assert.False(Icono.Visible)
