@@ -7,7 +7,7 @@ Imports Evnelio
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Runs each test on a thread of its own with fresh settings, opens the program's windows as it
+''' Runs every test on one UI thread with fresh settings, opens the program's windows as it
 ''' does, answers its message boxes and reaches the private members the tests drive.
 ''' </summary>
 Module Ayudante
