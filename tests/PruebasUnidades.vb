@@ -62,6 +62,27 @@ Public Class PruebasUnidades
                  End Sub)
     End Sub
 
+    ' A second drive's row, added as the refresh adds one; its item must show the row's changes.
+    <Fact>
+    Public Sub UnElementoQueNoEsElPrimeroMuestraSuFila()
+        EnHiloUI(Sub()
+                     Dim F = AbrirPrincipal()
+                     Dim Fila = dtParticiones.NewRow()
+                     Fila.ItemArray = dtParticiones.Rows(0).ItemArray
+                     Fila("EsAcUnidad") = "/segunda/"
+                     dtParticiones.Rows.Add(Fila)
+                     dtParticiones.AcceptChanges()
+                     Dim I = Elemento(F, "/segunda/")
+                     Dim Valor = CInt(Val(I.Controls("lblPorcOcupado").Text)) + 1
+
+                     Assert.Empty(Asignar(I, Valor))
+                     Esperar(2100)
+                     Assert.Equal(FormatearTamanioBytes(CDrive.ObtenerBytesLibresPPorcentajeDOcupacion(Fila("EsAcTamanio"), Valor)) & " libres", I.Controls("lblBytesDPorcentajeLLeno").Text)
+                     Assert.Equal("/segunda/", Configuracion.UniAMonRutaRaiz)
+                     Assert.True(CType(I.Controls("udParaAlertar"), UDisco).MostrarLupa)
+                 End Sub)
+    End Sub
+
     <Fact>
     Public Sub CeroEnUnaUnidadMonitoreadaLaQuita()
         EnHiloUI(Sub()

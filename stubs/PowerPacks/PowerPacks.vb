@@ -99,8 +99,18 @@ Namespace Microsoft.VisualBasic.PowerPacks
             End Set
         End Property
 
+        ' A changed row is shown again by its own item: Mono's CurrencyManager passes the change on
+        ' to its bindings only while it is editing that row.
         Private Sub List_ListChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs)
-            If e.ListChangedType <> ListChangedType.ItemChanged Then Synchronize()
+            If e.ListChangedType <> ListChangedType.ItemChanged Then
+                Synchronize()
+            ElseIf e.NewIndex >= 0 AndAlso e.NewIndex < items.Count Then
+                For Each copy As Control In items(e.NewIndex).Controls
+                    For Each binding As Binding In copy.DataBindings
+                        binding.ReadValue()
+                    Next
+                Next
+            End If
         End Sub
 
         ' Adds or removes items at the end until there is one per row, then points each item at its
