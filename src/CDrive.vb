@@ -423,15 +423,16 @@ Public Class CDrive
         'Yo: Buscamos la ubicación del en los arreglos
         Dim Posicion As Int16 = ObtenerPosicionDeArregloDeValorEnCadenaConSeparacion(ObtenerArregloDRaizDUnidadesMonitoreadas, ",", RutaRaiz)
 
-        ' This branch updates only the settings strings, not the shared arrays. The new drive
-        ' shows up in them after GenerarArreglosDUnidadesMonitoreadas(True). A new entry always
-        ' starts with last state 0.
+        ' This branch adds to the settings strings and then rebuilds the shared arrays from them,
+        ' so a later update does not rebuild the settings from arrays that lack the new drive. A
+        ' new entry always starts with last state 0.
         If (Posicion = -1) Or (ObtenerArregloDRaizDUnidadesMonitoreadas.Count = 0) Then 'No se encontró o no se han seleccionado unidades a monitorear
             'Yo: Sumamos los valores
             My.Settings.UniAMonRutaRaiz = SumarACadenaConSeparacion(RutaRaiz, My.Settings.UniAMonRutaRaiz)
             My.Settings.UniAMonNumeroSerie = SumarACadenaConSeparacion(NumeroDSerie, My.Settings.UniAMonNumeroSerie)
             My.Settings.UniAMonPorcOupadoPAlertar = SumarACadenaConSeparacion(PorcOcupadoPAlertar.ToString, My.Settings.UniAMonPorcOupadoPAlertar)
             My.Settings.UniAMonUltEstadoMon = SumarACadenaConSeparacion(0, My.Settings.UniAMonUltEstadoMon)
+            GenerarArreglosDUnidadesMonitoreadas(True)
         Else
             'Yo: Cadenas auxiliares
             Dim Aux1 As String = "", Aux2 As String = "", Aux3 As String = ""

@@ -23,10 +23,16 @@ Public Class PruebasReglas
                      CDrive.ActualizarUltimoEstadoDMon("/c/", CDrive.ecdResultadoChequedoDEspacio.ecdrcdeTodoBien)
                      Assert.Equal({"/a/,/b/", "S9,S2", "30,20", "2,1"}, Listas())
 
+                     ' A drive added after the lists were read is kept by the updates that follow.
+                     CDrive.AsignarUnaUnidadPMonitorear("/c/", "S3", 40)
+                     CDrive.ActualizarUltimoEstadoDMon("/b/", CDrive.ecdResultadoChequedoDEspacio.ecdrcdeTodoBien)
+                     CDrive.AsignarUnaUnidadPMonitorear("/a/", "S8", 35, CDrive.ecdResultadoChequedoDEspacio.ecdrcdeTodoBien)
+                     Assert.Equal({"/a/,/b/,/c/", "S8,S2,S3", "35,20,40", "2,2,0"}, Listas())
+
                      CDrive.RemoverUnaUnidadPMonitorear("/a/")
-                     Assert.Equal({"/b/", "S2", "20", "1"}, Listas())
+                     Assert.Equal({"/b/,/c/", "S2,S3", "20,40", "2,0"}, Listas())
                      Configuracion.Reload()
-                     Assert.Equal({"/b/", "S2", "20", "1"}, Listas())
+                     Assert.Equal({"/b/,/c/", "S2,S3", "20,40", "2,0"}, Listas())
                  End Sub)
     End Sub
 
