@@ -1,9 +1,11 @@
 Imports System.IO
+Imports System.Security.Cryptography
 Imports System.Text.RegularExpressions
 
 ''' <summary>
 ''' Members shared by the whole program: the partition table, the licence in use, the alert log and
-''' the helpers for the comma-separated settings lists, sizes, e-mail addresses and disk serials.
+''' the helpers for the comma-separated settings lists, sizes, e-mail addresses, disk serials and
+''' the SMTP password.
 ''' </summary>
 Public Module MGlobal
     Public Const URL_COMPRAR As String = "http://www.evnelio.example/comprar"
@@ -89,6 +91,22 @@ Public Module MGlobal
 
     Public Function DesencriptarCadena(ByVal Cadena As String) As String
         Return System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(Cadena))
+    End Function
+
+    ''' <summary>
+    ''' The SMTP password is kept encrypted for the current user. A saved value that can't be
+    ''' decrypted, such as one saved before in plain text or the empty default, is returned as it is.
+    ''' </summary>
+    Public Function ProtegerContrasenia(ByVal Contrasenia As String) As String
+        Return Convert.ToBase64String(ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(Contrasenia), Nothing, DataProtectionScope.CurrentUser))
+    End Function
+
+    Public Function DesprotegerContrasenia(ByVal Guardada As String) As String
+        Try
+            Return System.Text.Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(Guardada), Nothing, DataProtectionScope.CurrentUser))
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is CryptographicException
+            Return Guardada
+        End Try
     End Function
 
     Public Sub GuardarInicioAutomaticoEnRegDWin(ByVal Activar As Boolean)

@@ -173,7 +173,7 @@ L1:
             txtCorreosDestino.Text = My.Settings.CorreosDestino
             txtUsuario.Text = My.Settings.SMTPUsuario
             txtCorreo.Text = My.Settings.SMTPCorreo
-            txtContrasena.Text = My.Settings.SMTPContrasenia
+            txtContrasena.Text = DesprotegerContrasenia(My.Settings.SMTPContrasenia)
             txtPuerto.Text = My.Settings.SMTPPuerto
             cbActivarSSL.Checked = My.Settings.SMTPActivarSSL
             txtHost.Text = My.Settings.SMTPHost
@@ -265,7 +265,7 @@ L1:
         My.Settings.CorreosDestino = txtCorreosDestino.Text
         My.Settings.SMTPUsuario = txtUsuario.Text
         My.Settings.SMTPCorreo = txtCorreo.Text
-        My.Settings.SMTPContrasenia = txtContrasena.Text
+        My.Settings.SMTPContrasenia = ProtegerContrasenia(txtContrasena.Text)
         My.Settings.SMTPPuerto = CInt(txtPuerto.Text)
         My.Settings.SMTPActivarSSL = cbActivarSSL.Checked
         My.Settings.SMTPHost = txtHost.Text
@@ -607,7 +607,7 @@ L1:
         MM.BodyEncoding = System.Text.Encoding.UTF8
         MM.IsBodyHtml = False
         Dim C As New SmtpClient()
-        C.Credentials = New System.Net.NetworkCredential(Usuario, Password)
+        C.Credentials = New System.Net.NetworkCredential(Usuario, DesprotegerContrasenia(Password))
         C.Host = Servidor
         C.Port = Puerto
         C.EnableSsl = SSL

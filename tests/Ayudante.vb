@@ -159,6 +159,8 @@ Public Class ServidorSMTP
 
     Private ReadOnly Escucha As New TcpListener(IPAddress.Loopback, 0)
     Public ReadOnly Recibidos As New List(Of String)
+    ' The password of the last AUTH LOGIN.
+    Public Clave As String
 
     Public Sub New()
         Escucha.Start()
@@ -181,7 +183,17 @@ Public Class ServidorSMTP
                     Do
                         Dim Linea As String = Lector.ReadLine()
                         If Linea Is Nothing OrElse Linea.ToUpper.StartsWith("QUIT") Then Exit Do
-                        If Linea.ToUpper.StartsWith("DATA") Then
+                        Dim Respuesta As String = "250 ok"
+                        If Linea.ToUpper.StartsWith("EHLO") Then
+                            Escritor.WriteLine("250-prueba")
+                            Respuesta = "250 AUTH LOGIN"
+                        ElseIf Linea.ToUpper.StartsWith("AUTH LOGIN") Then
+                            Escritor.WriteLine("334 VXNlcm5hbWU6")
+                            Lector.ReadLine()
+                            Escritor.WriteLine("334 UGFzc3dvcmQ6")
+                            Clave = Text.Encoding.UTF8.GetString(Convert.FromBase64String(Lector.ReadLine()))
+                            Respuesta = "235 ok"
+                        ElseIf Linea.ToUpper.StartsWith("DATA") Then
                             Escritor.WriteLine("354 fin con .")
                             Dim Mensaje As New Text.StringBuilder
                             Do
@@ -193,7 +205,7 @@ Public Class ServidorSMTP
                                 Recibidos.Add(Mensaje.ToString)
                             End SyncLock
                         End If
-                        Escritor.WriteLine("250 ok")
+                        Escritor.WriteLine(Respuesta)
                     Loop
                     Escritor.WriteLine("221 adios")
                 End Using

@@ -28,6 +28,9 @@ Public Class PruebasCorreo
                          Assert.StartsWith("Envío exitoso.", Textos(1))
                          Assert.Single(Servidor.Recibidos)
                          Assert.Contains("uno@prueba.example", Servidor.Recibidos(0))
+                         ' The password is sent as typed, and not kept in plain text in the settings.
+                         Assert.Equal("clave", Servidor.Clave)
+                         Assert.NotEqual("clave", Configuracion.SMTPContrasenia)
                          Mensajes(Sub() F.Close(), DialogResult.Yes)
 
                          Configuracion.Reload()
