@@ -19,9 +19,9 @@ Public Class CSoloNumeros
     Private Sub txtTextboxOrigen_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         On Error GoTo L1
         'En el textbox que nos muevan no meten nada más que números
-        If Not IsNumeric(e.KeyChar) And Asc(e.KeyChar) <> 8 Then
-            ' Every key that IsNumeric rejects is discarded, except code 8, Backspace, so deletion
-            ' still works.
+        If Not IsNumeric(e.KeyChar) And Not Char.IsControl(e.KeyChar) Then
+            ' Every key that IsNumeric rejects is discarded, except control characters such as
+            ' Backspace and the copy, cut, paste and select-all shortcuts, so those still work.
             e.Handled = True
         End If
 L0:     Exit Sub

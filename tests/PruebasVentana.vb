@@ -15,9 +15,12 @@ Public Class PruebasVentana
                      Dim Tecla As New KeyPressEventArgs("a"c)
                      Llamar(F.txtPuerto, "OnKeyPress", Tecla)
                      Assert.True(Tecla.Handled)
-                     Tecla = New KeyPressEventArgs("5"c)
-                     Llamar(F.txtPuerto, "OnKeyPress", Tecla)
-                     Assert.False(Tecla.Handled)
+                     ' 22 is Ctrl+V, paste.
+                     For Each Caracter In {"5"c, ChrW(22)}
+                         Tecla = New KeyPressEventArgs(Caracter)
+                         Llamar(F.txtPuerto, "OnKeyPress", Tecla)
+                         Assert.False(Tecla.Handled)
+                     Next
                      F.txtPuerto.Text = "25a"
                      Assert.Equal("", F.txtPuerto.Text)
                      F.txtPuerto.Text = "2525"
