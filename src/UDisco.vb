@@ -94,18 +94,23 @@ L1:
 
         With Me.picDisco
             ' Layers go fill, then magnifier, then alert, and later layers cover earlier ones.
+            Dim ImagenAnterior As Image = .Image
             .Image = My.Resources.Disco_90x90_fw
+            If ImagenAnterior IsNot Nothing Then ImagenAnterior.Dispose()
             Dim grD As Graphics = Graphics.FromImage(picDisco.Image)
             grD.DrawImage(My.Resources.lleno_de_disco_90x90_fw, New Point(0, intAltura))
+            grD.Dispose()
 
             If (MostrarLupa) Then
                 Dim grL As Graphics = Graphics.FromImage(.Image)
                 grL.DrawImage(My.Resources.Lupa, New Rectangle(New Point(0, Me.Height - My.Resources.Lupa.Height), New Size(69, 45)))
+                grL.Dispose()
             End If
 
             If (MostrarAlerta) Then
                 Dim grA As Graphics = Graphics.FromImage(picDisco.Image)
                 grA.DrawImage(My.Resources.Error2_24x24_fw, New Point(0, 0))
+                grA.Dispose()
             End If
 
         End With

@@ -619,6 +619,8 @@ L1:
         Catch ex As SmtpException
             AgregarAlerta(ex.Message, "", Me, True)
         End Try
+        MM.Dispose()
+        C.Dispose()
         Return E
     End Function
 
