@@ -684,7 +684,7 @@ L1:
     End Sub
 
 
-    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picEvnelio.Click
+    Private Sub picEvnelio_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picEvnelio.Click
         Try
             Process.Start("http://www.evnelio.example")
         Catch ex As Exception
@@ -692,7 +692,7 @@ L1:
         End Try
     End Sub
 
-    Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picLogotipo.Click
+    Private Sub picLogotipo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picLogotipo.Click
         Try
             Process.Start("http://www.evnelio.example/redirecciona?destino=sccheckspace")
         Catch ex As Exception
