@@ -431,7 +431,7 @@ Public Class CDrive
             My.Settings.UniAMonRutaRaiz = SumarACadenaConSeparacion(RutaRaiz, My.Settings.UniAMonRutaRaiz)
             My.Settings.UniAMonNumeroSerie = SumarACadenaConSeparacion(NumeroDSerie, My.Settings.UniAMonNumeroSerie)
             My.Settings.UniAMonPorcOupadoPAlertar = SumarACadenaConSeparacion(PorcOcupadoPAlertar.ToString, My.Settings.UniAMonPorcOupadoPAlertar)
-            My.Settings.UniAMonUltEstadoMon = SumarACadenaConSeparacion(0, My.Settings.UniAMonUltEstadoMon)
+            My.Settings.UniAMonUltEstadoMon = SumarACadenaConSeparacion(ecdResultadoChequedoDEspacio.ecdrcdeChequeoSinRealizar, My.Settings.UniAMonUltEstadoMon)
             GenerarArreglosDUnidadesMonitoreadas(True)
         Else
             'Yo: Cadenas auxiliares
